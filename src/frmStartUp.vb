@@ -133,7 +133,8 @@ Public Class frmStartUp
 
 	Public Sub ScreenHiding(ByVal sender As Object)
 		ptGlass = oMag.Location
-		ptMagnified = oMag.Owner.Location
+		' On exit the view may close first, leaving the glass without an owner.
+		If oMag.Owner IsNot Nothing Then ptMagnified = oMag.Owner.Location
 		bGlassVisible = False
 	End Sub
 
@@ -163,5 +164,13 @@ Public Class frmStartUp
 		mnuOpaque75.Checked = True
 		dbOpacity = 0.75
 		PrepareView()
+	End Sub
+
+	Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
+		Dim oAboutDlg As frmAbout
+
+		oAboutDlg = New frmAbout()
+		oAboutDlg.ShowDialog()
+		oAboutDlg = Nothing
 	End Sub
 End Class
