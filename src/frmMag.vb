@@ -15,6 +15,8 @@ Public Class frmMag
         InitializeComponent()
 
         'Add any initialization after the InitializeComponent() call
+        ' Mono's NotifyIcon(IContainer) leaves the icon out of components, so Dispose would leave it in the tray.
+        components.Add(ntfMain)
         Init()
 
     End Sub

@@ -26,6 +26,8 @@ Public Class frmStartUp
 
 		'This call is required by the Windows Form Designer.
 		InitializeComponent()
+		' Mono's NotifyIcon(IContainer) leaves the icon out of components, so Dispose would leave it in the tray.
+		components.Add(ntfMain)
 
 	End Sub
 

@@ -70,20 +70,6 @@ Public Class MagTests
                End Sub)
     End Sub
 
-    <Fact>
-    Public Sub GlassExitHidesItsTrayIconAndEndsProgram()
-        Ui.Run(Sub()
-                   Dim oStart As New frmStartUp()
-                   Dim oGlass As frmMag = Nothing
-                   Ui.RunLoop(oStart, Sub()
-                                          oStart.ShowMag()
-                                          oGlass = Ui.OpenForm(Of frmMag)()
-                                          oGlass.MenuItem6.PerformClick()
-                                      End Sub)
-                   Assert.False(oGlass.ntfMain.Visible)
-               End Sub)
-    End Sub
-
     ''' <summary>
     ''' The halves of the primary working area split the quadrants; a point on a centre line counts
     ''' as right or lower.

@@ -88,6 +88,7 @@ Public Class StartUpTests
 
                    oGlass.Close()
                    Assert.True(Ui.WaitFor(Function() oView.IsDisposed AndAlso oGlass.IsDisposed))
+                   Assert.Null(oGlass.ntfMain.Icon)
 
                    oStart.ShowMag()
                    Dim oNewGlass As frmMag = Ui.OpenForm(Of frmMag)()
@@ -120,12 +121,21 @@ Public Class StartUpTests
                End Sub)
     End Sub
 
-    <Fact>
-    Public Sub ExitHidesTrayIconAndEndsProgram()
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub ExitFromEitherTrayMenuEndsProgram(ByVal bFromGlass As Boolean)
         Ui.Run(Sub()
                    Dim oStart As New frmStartUp()
-                   Ui.RunLoop(oStart, Sub() oStart.MenuItem6.PerformClick())
-                   Assert.False(oStart.ntfMain.Visible)
+                   Dim oGlass As frmMag = Nothing
+                   Ui.RunLoop(oStart, Sub()
+                                          oStart.ShowMag()
+                                          oGlass = Ui.OpenForm(Of frmMag)()
+                                          If bFromGlass Then oGlass.MenuItem6.PerformClick() Else oStart.MenuItem6.PerformClick()
+                                      End Sub)
+                   ' The chosen menu's icon is hidden; the other goes with its disposed form.
+                   Assert.False(If(bFromGlass, oGlass.ntfMain, oStart.ntfMain).Visible)
+                   Assert.Null(If(bFromGlass, oStart.ntfMain, oGlass.ntfMain).Icon)
                End Sub)
     End Sub
 
