@@ -8,7 +8,7 @@ int GdipDeleteGraphics(void *graphics);
 
 static Display *display;
 
-/* hWnd 0 is the whole screen: the X display's root window. */
+/* frmMag asks only for hWnd 0, the whole screen: the X display's root window. */
 void *GetDC(int hWnd)
 {
     void *graphics = NULL;
@@ -17,7 +17,7 @@ void *GetDC(int hWnd)
         display = XOpenDisplay(NULL);
     if (display == NULL)
         return NULL;
-    GdipCreateFromXDrawable_linux(hWnd ? (Drawable)hWnd : DefaultRootWindow(display), display, &graphics);
+    GdipCreateFromXDrawable_linux(DefaultRootWindow(display), display, &graphics);
     return graphics;
 }
 
