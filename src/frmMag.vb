@@ -73,7 +73,8 @@ Public Class frmMag
 
 
         'Re-init the offscreen drawing buffer
-        oBuffer = New Bitmap(Me.ClientSize.Width, Me.ClientSize.Height)
+        If Not (oBuffer Is Nothing) Then oBuffer.Dispose()
+        oBuffer = New Bitmap(Math.Max(Me.ClientSize.Width, 1), Math.Max(Me.ClientSize.Height, 1))
     End Sub
 
     Public Sub GrabRegion()
@@ -199,6 +200,7 @@ Public Class frmMag
 
         oAboutDlg = New frmAbout()
         oAboutDlg.ShowDialog()
+        oAboutDlg.Dispose()
         oAboutDlg = Nothing
     End Sub
 End Class

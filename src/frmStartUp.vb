@@ -128,8 +128,10 @@ Public Class frmStartUp
 		Me.Hide()
 	End Sub
 
-	Private Sub ntfMain_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ntfMain.Click
-		ShowMag()
+	Private Sub ntfMain_Click(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ntfMain.MouseClick
+		' Only the left button opens the glass: the right one gives the menu, and Mono raises its click
+		' after the chosen item has run, even after Exit.
+		If e.Button = MouseButtons.Left Then ShowMag()
 	End Sub
 
 
@@ -173,6 +175,7 @@ Public Class frmStartUp
 
 		oAboutDlg = New frmAbout()
 		oAboutDlg.ShowDialog()
+		oAboutDlg.Dispose()
 		oAboutDlg = Nothing
 	End Sub
 End Class

@@ -1,3 +1,5 @@
+Imports System.Reflection
+
 ''' <summary>
 ''' The startup form's jobs: the start, the tray click that opens the glass and its view, and the
 ''' zoom, opacity, About and Exit items of its tray menu.
@@ -26,7 +28,7 @@ Public Class StartUpTests
     Public Sub TrayClickOpensGlassWithItsViewOnce()
         Ui.Run(Sub()
                    Dim oStart As New frmStartUp()
-                   oStart.ShowMag()
+                   Ui.Raise(oStart.ntfMain, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
                    Dim oGlass As frmMag = Ui.OpenForm(Of frmMag)()
                    Dim oView As frmMagnifed = TryCast(oGlass.Owner, frmMagnifed)
                    Assert.NotNull(oView)
@@ -36,6 +38,31 @@ Public Class StartUpTests
                    oStart.ShowMag()
                    Assert.Single(Application.OpenForms.OfType(Of frmMag)())
                    Assert.Single(Application.OpenForms.OfType(Of frmMagnifed)())
+               End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A right click gives the menu alone. Mono raises the icon's click once the menu has closed,
+    ''' after Exit too, where a glass opened then would outlive the program.
+    ''' </summary>
+    <Fact>
+    Public Sub RightClickGivesTheMenuAndNoGlass()
+        Ui.Run(Sub()
+                   Dim oStart As New frmStartUp()
+                   ' Closes the menu as a click beside it does.
+                   Dim oClose As New Timer With {.Interval = 300}
+                   AddHandler oClose.Tick, Sub()
+                                               oClose.Stop()
+                                               GetType(ContextMenu).GetMethod("Hide", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oStart.mnuTray, Nothing)
+                                           End Sub
+                   Dim iGlasses As Integer = -1
+                   Ui.RunLoop(oStart, Sub()
+                                          oClose.Start()
+                                          Ui.Raise(oStart.ntfMain, "OnMouseUp", New MouseEventArgs(MouseButtons.Right, 1, 0, 0, 0))
+                                          iGlasses = Application.OpenForms.OfType(Of frmMag)().Count()
+                                          Application.Exit()
+                                      End Sub)
+                   Assert.Equal(0, iGlasses)
                End Sub)
     End Sub
 

@@ -51,9 +51,10 @@ Public Module Ui
     ''' <summary>
     ''' Raises an event as Windows Forms does, through the sender's own non-public On... method.
     ''' </summary>
-    Public Sub Raise(ByVal sender As Object, ByVal onMethod As String)
+    Public Sub Raise(ByVal sender As Object, ByVal onMethod As String, Optional ByVal e As EventArgs = Nothing)
+        If e Is Nothing Then e = EventArgs.Empty
         sender.GetType().GetMethod(onMethod, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public,
-                                   Nothing, {GetType(EventArgs)}, Nothing).Invoke(sender, {EventArgs.Empty})
+                                   Nothing, {e.GetType()}, Nothing).Invoke(sender, {e})
     End Sub
 
     ''' <summary>
