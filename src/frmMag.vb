@@ -78,50 +78,50 @@ Public Class frmMag
     End Sub
 
     Public Sub GrabRegion()
+        Dim BufferHdc As IntPtr
         Dim ScreenHdc As IntPtr
-        Dim oHdc As IntPtr
 
-        Dim MagBmp As Graphics
-        Dim ViewPos As New Point(0, 0)
+        Dim BufferGraphics As Graphics
+        Dim ClientOrigin As New Point(0, 0)
 
-        Dim ScreenContext As Graphics
+        Dim ViewGraphics As Graphics
 
         ' Top-left of the client area in screen coordinates, the source origin for the copy.
-        ScreenPos = Me.PointToScreen(ViewPos)
-        oHdc = GetDC(0)
+        ScreenPos = Me.PointToScreen(ClientOrigin)
+        ScreenHdc = GetDC(0)
 
         ' The buffer keeps the frame's unscaled size; enlarging happens only in DrawImage.
-        MagBmp = Graphics.FromImage(oBuffer)
-        MagBmp.Clear(Color.Black)
-        ScreenHdc = MagBmp.GetHdc()
+        BufferGraphics = Graphics.FromImage(oBuffer)
+        BufferGraphics.Clear(Color.Black)
+        BufferHdc = BufferGraphics.GetHdc()
 
-        BitBlt(ScreenHdc, _
+        BitBlt(BufferHdc, _
                0, _
                0, _
                Me.ClientSize.Width, _
                Me.ClientSize.Height, _
-               oHdc, _
+               ScreenHdc, _
                ScreenPos.X, _
                ScreenPos.Y, _
                SRCCOPY)
 
         ' Screen and bitmap DCs are released before the buffer is drawn, and the Graphics is
         ' disposed only after its HDC is released.
-        ReleaseDC(0, oHdc)
+        ReleaseDC(0, ScreenHdc)
 
-        MagBmp.ReleaseHdc(ScreenHdc)
-        ScreenHdc = Nothing
+        BufferGraphics.ReleaseHdc(BufferHdc)
+        BufferHdc = Nothing
 
-        MagBmp.Dispose()
-        MagBmp = Nothing
+        BufferGraphics.Dispose()
+        BufferGraphics = Nothing
 
         ' Drawn straight onto the view and not kept, so the image lasts only until the next tick
         ' or repaint.
-        ScreenContext = oView.CreateGraphics()
-        ScreenContext.DrawImage(oBuffer, _
+        ViewGraphics = oView.CreateGraphics()
+        ViewGraphics.DrawImage(oBuffer, _
                                 0, 0, _
                                 oView.ClientSize.Width, oView.ClientSize.Height)
-        ScreenContext.Dispose()
+        ViewGraphics.Dispose()
 
     End Sub
 
