@@ -14,10 +14,11 @@ Public Class MagTests
                    oView.Location = New Point(0, 0)
                    ' A red patch, 40x20, lies 10 pixels into the glass's client area.
                    Dim oPatch As New Form With {.FormBorderStyle = FormBorderStyle.None, .BackColor = Color.Red, .ShowInTaskbar = False,
-                                                .StartPosition = FormStartPosition.Manual, .TopMost = True,
-                                                .Bounds = New Rectangle(oGlass.PointToScreen(New Point(10, 10)), New Size(40, 20))}
+                                                .StartPosition = FormStartPosition.Manual, .TopMost = True}
                    oGlass.AddOwnedForm(oPatch)
                    oPatch.Show()
+                   ' Set once shown: set before, Mono now and then widened or moved the patch.
+                   oPatch.Bounds = New Rectangle(oGlass.PointToScreen(New Point(10, 10)), New Size(40, 20))
                    Ui.WaitFor(Function() False, 500)
 
                    oGlass.GrabRegion()
