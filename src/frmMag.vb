@@ -119,8 +119,8 @@ Public Class frmMag
         ' or repaint.
         ViewGraphics = oView.CreateGraphics()
         ViewGraphics.DrawImage(oBuffer, _
-                                0, 0, _
-                                oView.ClientSize.Width, oView.ClientSize.Height)
+                               0, 0, _
+                               oView.ClientSize.Width, oView.ClientSize.Height)
         ViewGraphics.Dispose()
 
     End Sub
